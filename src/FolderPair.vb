@@ -440,3 +440,12 @@ Public Property GlobalFileIgnore() As List(Of String)
 	End Property
 
 End Class
+
+''' <summary>
+''' How a newer file in the Target is treated: ask for each, always overwrite it, or never.
+''' </summary>
+Public Enum OverwriteOption
+	Ask
+	Always
+	Never
+End Enum

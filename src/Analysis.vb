@@ -236,9 +236,9 @@ Public Class Analysis
         TgtDict = New Dictionary(Of String, DirectoryItem)(TgtDir.Dict)
 
         ' Set the trees up to receive the analysis
-        SrcRoot = SrcDir.Dict("\")
+        SrcRoot = SrcDir.Dict(Path.DirectorySeparatorChar)
         DirectoryItem.ResetState(SrcRoot)
-        TgtRoot = TgtDir.Dict("\")
+        TgtRoot = TgtDir.Dict(Path.DirectorySeparatorChar)
         DirectoryItem.ResetState(TgtRoot)
     End Sub
 
@@ -475,7 +475,7 @@ Public Class Analysis
         Dim OutFile As String
         ' A null or empty dictionary writes nothing and shows no dialog.
         If Dict Is Nothing OrElse Dict.Count < 1 Then Exit Sub
-        Dim DInfo As DirectoryItem = Dict.Item("\")
+        Dim DInfo As DirectoryItem = Dict.Item(Path.DirectorySeparatorChar)
         Dim Startdir As String = DInfo.FullName
 
         ' Prompt the user to supply a path and file name for the tree view

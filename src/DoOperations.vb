@@ -124,7 +124,7 @@ Public Class DoOperations
             ' target cannot be replaced or removed.
             If ClearFileAttr(FP) Then
                 Try
-                    My.Computer.FileSystem.DeleteFile(FP, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+                    FileIO.FileSystem.DeleteFile(FP, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
                     Results.FilesDeleted.Add(I, Results.FilesToDelete(I))
                 Catch ex As OperationCanceledException
                     Results.FilesSkipped.Add(I, Results.FilesToDelete(I))

@@ -330,14 +330,14 @@ Public Class DirectoryItem
 End Class
 
 ''' <summary>
-''' The path must contain "\". Otherwise LastIndexOf returns -1 and Substring throws. Example:
-''' "C:\Data\Src" passes "C:\Data" as the containing folder.
+''' The path is cut at its last separator. Example: "C:\Data\Src" passes "C:\Data" as the
+''' containing folder, and "/data" passes "/".
 ''' </summary>
 Public Class RootItem
 	Inherits DirectoryItem
 
 	Public Sub New(ByVal DirectoryName As String)
-		MyBase.New(Nothing, New WinAPI.ItemData(DirectoryName.Substring(0, DirectoryName.LastIndexOf("\"))))
+		MyBase.New(Nothing, New WinAPI.ItemData(Path.GetDirectoryName(DirectoryName)))
 		Dim File As New DirectoryInfo(DirectoryName)
 		' A drive root such as "C:\" has Name "C:\", so it is stored as "C:" with no containing
 		' folder.

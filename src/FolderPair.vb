@@ -113,6 +113,8 @@ Public Class FolderPairs
 	''' </summary>
 	Public Shared Function ExportAll(ByVal appExportData As String) As Boolean
 		Using tw As New IO.StreamWriter(appExportData, False)
+			' XmlSerializer writes the writer's NewLine; the importer parses CRLF lines.
+			tw.NewLine = vbCrLf
 			Try
 				Dim ExportList() As Object = {LogOptions.Logging_On, LogOptions.LogRetain, m_DirExclude, m_FileExclude, m_DirIgnore, m_FileIgnore}
 

@@ -260,8 +260,8 @@ Public Class PreviewDetails
             .Items.Clear()
             .Items.AddRange(Results.GetResults(ResSet.Preview Or ResSet.Files))
         End With
-        ' "\" is the root key of the source list.
-        CountUnchanged(MainForm.SrcList("\"))
+        ' A lone separator is the root key of the source list.
+        CountUnchanged(MainForm.SrcList(IO.Path.DirectorySeparatorChar))
         lvNoAction.Items(0).SubItems(1).Text = UCDirs.ToString(NumFormat)
         lvNoAction.Items(1).SubItems(1).Text = UCFiles.ToString(NumFormat)
         lvNoAction.Items(2).SubItems(1).Text = UCBytes.ToString(NumFormat)
@@ -336,6 +336,10 @@ Public Class PreviewDetails
             'making a change.
             'create new "No Action" item.
             Dim NoAction As ListViewItem = lvi.Clone
+            ' Mono's Clone leaves the cells' Tags empty, and the revert reads them from this row.
+            For n1 As Integer = 0 To lvi.SubItems.Count - 1
+                NoAction.SubItems(n1).Tag = lvi.SubItems(n1).Tag
+            Next
             NoAction.Text = ("No Action")
             NoAction.ForeColor = Color.MidnightBlue
             'update item.

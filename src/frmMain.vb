@@ -282,6 +282,11 @@ Public Class frmMain
 
     End Sub
 
+    Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
+        ' Closing the main window ends the program, and Sub Main then saves the pairs.
+        Me.Close()
+    End Sub
+
     Private Sub ImportPairsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImportPairsToolStripMenuItem.Click
         If ofdOpenImportList.InitialDirectory.Equals("") Then
             ofdOpenImportList.InitialDirectory = AppDataPath
@@ -677,14 +682,14 @@ Public Class frmMain
 
             ' display element stats
             Dim di As DirectoryItem
-            ' The key "\" is the root entry of a DirList. Its totals fill lvStats rows 1-3 for the
+            ' The key of a lone separator is the root entry of a DirList. Its totals fill lvStats rows 1-3 for the
             ' source and 6-8 for the target, matching the row layout set up in the designer.
-            di = Me.SrcList("\")
+            di = Me.SrcList(IO.Path.DirectorySeparatorChar)
             With lvStats
                 .Items(1).SubItems(1).Text = di.TotDirs.ToString()
                 .Items(2).SubItems(1).Text = di.TotFiles.ToString()
                 .Items(3).SubItems(1).Text = di.TotBytes.ToString("#,##0")
-                di = Me.TgtList("\")
+                di = Me.TgtList(IO.Path.DirectorySeparatorChar)
                 .Items(6).SubItems(1).Text = di.TotDirs.ToString()
                 .Items(7).SubItems(1).Text = di.TotFiles.ToString()
                 .Items(8).SubItems(1).Text = di.TotBytes.ToString("#,##0")
@@ -827,7 +832,7 @@ Public Class frmMain
         With lvStats
             .BeginUpdate()
             Dim di As DirectoryItem
-            di = Me.TgtList("\")
+            di = Me.TgtList(IO.Path.DirectorySeparatorChar)
             .Items(6).SubItems(1).Text = di.TotDirs.ToString()
             .Items(7).SubItems(1).Text = di.TotFiles.ToString()
             .Items(8).SubItems(1).Text = di.TotBytes.ToString("#,##0")

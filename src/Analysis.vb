@@ -499,7 +499,7 @@ Public Class Analysis
             WriteTree(SW, DInfo, TLev)
             SW.Close()
             ' Opens the report with the program registered for its extension.
-            Process.Start(OutFile)
+            OpenDocument(OutFile)
         End With
     End Sub
 

@@ -35,6 +35,18 @@ Module Globals
     End Sub
 
     ''' <summary>
+    ''' Opens a written report with the program registered for its type. Where none can be started
+    ''' (Mono hands no document to the desktop) the failure is logged and the report stays written.
+    ''' </summary>
+    Public Sub OpenDocument(ByVal FileName As String)
+        Try
+            Process.Start(FileName)
+        Catch ex As ComponentModel.Win32Exception
+            MyLog.WriteLine("Error: Cannot open " & FileName & " -- " & ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Copies a key collection into an array, so the caller may change the dictionary while it
     ''' walks the keys.
     ''' </summary>

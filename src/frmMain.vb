@@ -255,7 +255,7 @@ Public Class frmMain
         Analysis.ShowState(stw, PreviewComplete)
         stw.Close()
         ' Opens the saved file with its associated application.
-        Process.Start(strFileName)
+        OpenDocument(strFileName)
     End Sub
 
     Private Sub ShowTreesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowTreesToolStripMenuItem.Click

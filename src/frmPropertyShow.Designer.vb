@@ -35,8 +35,6 @@ Partial Class frmPropertyShow
         '
         'frmPropertyShow
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(464, 481)
         Me.Controls.Add(Me.PropertyGrid1)
         Me.Name = "frmPropertyShow"

@@ -11,26 +11,45 @@ Public Class ScanTests
             T.MakeFile("src/sub/deep/c.bin", 5000)
             T.MakeFile("src/.hidden/d.txt", 7)
             T.MakeDir("src/empty")
-            Dim Base As String = Path.Combine(T.Root, "src")
 
-            Dim DL As New DirList(Base)
+            Dim DL As New DirList(T.Src)
 
-            Dim Sep As String = Path.DirectorySeparatorChar
-            Assert.Equal({Sep, Sep & "empty", Sep & "sub", Sep & "sub" & Sep & "deep"}, DL.Keys)
-            Dim RootDir As DirectoryItem = DL(Sep)
-            Assert.Equal(Base, DL.FullName)
+            Assert.Equal({"/", "/empty", "/sub", "/sub/deep"}, DL.Keys)
+            Dim RootDir As DirectoryItem = DL("/")
+            Assert.Equal(T.Src, DL.FullName)
             Assert.Equal(3, RootDir.TotDirs)
             Assert.Equal(3, RootDir.TotFiles)
             Assert.Equal(5310D, RootDir.TotBytes)
             Dim A As FileItem = RootDir.Files.Single
-            Assert.Equal("a.txt", A.Name)
-            Assert.Equal(Path.Combine(Base, "a.txt"), A.FullName)
+            Assert.Equal("/a.txt", A.Key)
+            Assert.Equal(Path.Combine(T.Src, "a.txt"), A.FullName)
             Assert.Equal(10L, A.Length)
             Assert.Equal(Stamp.AddTicks(1234560), A.LastWriteTimeUTC)
             Assert.Equal(File.GetLastWriteTimeUtc(A.FullName), A.LastWriteTimeUTC)
             Assert.Equal(FileAttribute.Archive, A.Attributes)
-            Assert.Same(A, DL.GetFileItem(Path.Combine(Base, "a.txt")))
+            Assert.Equal(FileAttribute.Directory, DL("/sub").Attributes)
+            Assert.Same(A, DL.GetFileItem(Path.Combine(T.Src, "a.txt")))
             Assert.True(DL.IsNTFS)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ReadOnlyFileAndRootLevelFolder()
+        Using T As New TestTree
+            File.SetAttributes(T.MakeFile("src/ro.txt", 1), FileAttributes.ReadOnly)
+
+            Dim DL As New DirList(T.Src)
+
+            Assert.Equal(FileAttribute.ReadOnly Or FileAttribute.Archive, DL("/").Files.Single.Attributes)
+            ' A folder straight under the file system root keeps its leading separator.
+            Assert.Equal("/tmp", New RootItem("/tmp").FullName)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MissingFolderFailsTheScan()
+        Using T As New TestTree
+            Assert.Throws(Of ApplicationException)(Function() New DirList(Path.Combine(T.Root, "missing")))
         End Using
     End Sub
 End Class

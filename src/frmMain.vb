@@ -682,8 +682,8 @@ Public Class frmMain
 
             ' display element stats
             Dim di As DirectoryItem
-            ' The key of a lone separator is the root entry of a DirList. Its totals fill lvStats rows 1-3 for the
-            ' source and 6-8 for the target, matching the row layout set up in the designer.
+            ' A lone separator is the key of a DirList's root entry. Its totals fill lvStats rows 1-3 for
+            ' the source and 6-8 for the target, matching the row layout set up in the designer.
             di = Me.SrcList(IO.Path.DirectorySeparatorChar)
             With lvStats
                 .Items(1).SubItems(1).Text = di.TotDirs.ToString()

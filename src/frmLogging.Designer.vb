@@ -177,7 +177,6 @@ Partial Class frmLogging
         Me.nudDaysToKeep.Name = "nudDaysToKeep"
         Me.nudDaysToKeep.Size = New System.Drawing.Size(45, 20)
         Me.nudDaysToKeep.TabIndex = 2
-        Me.nudDaysToKeep.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.nudDaysToKeep.ThousandsSeparator = True
         '
         'rbDisable

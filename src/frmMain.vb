@@ -566,6 +566,9 @@ Public Class frmMain
     End Sub
 
     Private Sub laButtonOthers_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' A right click raises Click too; it opens the context menu and must not start a scan,
+        ' which disables that menu.
+        If TypeOf e Is MouseEventArgs AndAlso CType(e, MouseEventArgs).Button = MouseButtons.Right Then Exit Sub
         ' sender is late-bound. Its Tag holds the FolderPair stored by MakePairButton.
         ActiveFP = sender.tag
         Me.CurrentButton = sender

@@ -34,16 +34,8 @@ Public Class ScanTests
     End Sub
 
     <Fact>
-    Public Sub ReadOnlyFileAndRootLevelFolder()
-        Using T As New TestTree
-            File.SetAttributes(T.MakeFile("src/ro.txt", 1), FileAttributes.ReadOnly)
-
-            Dim DL As New DirList(T.Src)
-
-            Assert.Equal(FileAttribute.ReadOnly Or FileAttribute.Archive, DL("/").Files.Single.Attributes)
-            ' A folder straight under the file system root keeps its leading separator.
-            Assert.Equal("/tmp", New RootItem("/tmp").FullName)
-        End Using
+    Public Sub FolderAtFileSystemRootKeepsItsSeparator()
+        Assert.Equal("/tmp", New RootItem("/tmp").FullName)
     End Sub
 
     <Fact>

@@ -132,7 +132,7 @@ Partial Class PreviewDetails
         Me.laTgtBase.ForeColor = System.Drawing.Color.MidnightBlue
         Me.laTgtBase.Location = New System.Drawing.Point(570, 14)
         Me.laTgtBase.Name = "laTgtBase"
-        Me.laTgtBase.Size = New System.Drawing.Size(222, 13)
+        Me.laTgtBase.Size = New System.Drawing.Size(222, 15)
         Me.laTgtBase.TabIndex = 5
         Me.laTgtBase.Text = "\\backuphost.example\Save\NetLibraries\"
         '
@@ -152,7 +152,7 @@ Partial Class PreviewDetails
         Me.laSrcBase.ForeColor = System.Drawing.Color.MidnightBlue
         Me.laSrcBase.Location = New System.Drawing.Point(278, 14)
         Me.laSrcBase.Name = "laSrcBase"
-        Me.laSrcBase.Size = New System.Drawing.Size(222, 13)
+        Me.laSrcBase.Size = New System.Drawing.Size(222, 15)
         Me.laSrcBase.TabIndex = 3
         Me.laSrcBase.Text = "C:\NetLibraries\"
         '
@@ -172,7 +172,7 @@ Partial Class PreviewDetails
         Me.laPairName.ForeColor = System.Drawing.Color.MidnightBlue
         Me.laPairName.Location = New System.Drawing.Point(61, 14)
         Me.laPairName.Name = "laPairName"
-        Me.laPairName.Size = New System.Drawing.Size(153, 13)
+        Me.laPairName.Size = New System.Drawing.Size(153, 15)
         Me.laPairName.TabIndex = 1
         Me.laPairName.Text = "NetLibrariesToBackupHost"
         '

@@ -13,10 +13,8 @@ Public Class frmLogging
             If result <> Windows.Forms.DialogResult.Yes Then
                 Exit Sub
             End If
-            LogOptions.Logging_On = False
-        Else
-            LogOptions.Logging_On = True
         End If
+        LogOptions.Logging_On = Not Me.rbDisable.Checked
 
         ' Value is a Decimal limited to 0..1000 by the designer, so the conversion cannot
         ' overflow.
@@ -32,10 +30,13 @@ Public Class frmLogging
 
         If LogOptions.Logging_On Then
             rbEnable.Checked = True
+        Else
+            Me.rbDisable.Checked = True
+        End If
+        If MyLog.IsLogging Then
             Me.laCurLogState.Text = "Logging"
             Me.cmdChangeLogState.Text = "Stop Logging"
         Else
-            Me.rbDisable.Checked = True
             Me.laCurLogState.Text = "Not Logging"
             Me.cmdChangeLogState.Text = "Begin Logging"
         End If

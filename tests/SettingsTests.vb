@@ -102,6 +102,27 @@ Public Class SettingsTests
     End Sub
 
     ''' <summary>
+    ''' OK with Disable checked keeps logging off when this session writes no log (no question asked).
+    ''' </summary>
+    <Fact>
+    Public Sub DisableStaysOffWhenNotLogging()
+        Using T As New TestTree
+            MyLog.Close()
+            LogOptions.Logging_On = False
+            Try
+                Using F As New frmLogging
+                    F.Show()
+                    Assert.True(F.rbDisable.Checked)
+                    F.cmdOK.PerformClick()
+                End Using
+                Assert.False(LogOptions.Logging_On)
+            Finally
+                LogOptions.Logging_On = True
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' An export read back by the import dialog lists the same pairs; names that exist are grey.
     ''' </summary>
     <Fact>

@@ -1,5 +1,6 @@
 ''' <summary>
-''' The mirror: DoOperations.Execute after AnalyzePair, as frmMain runs it.
+''' The mirror: DoOperations.Execute after AnalyzePair, as frmMain runs it, and the statistics that
+''' Save/View Stats writes through Analysis.ShowState.
 ''' </summary>
 Public Class MirrorTests
     Private Shared ReadOnly Stamp As New Date(2022, 6, 1, 12, 0, 0, DateTimeKind.Utc)
@@ -78,6 +79,37 @@ Public Class MirrorTests
             Assert.Equal({"/vanishes.txt"}, Errors)
             Assert.Equal({"/vanishes.txt"}, TestTree.Keys(Results.FilesSkipped))
             Assert.Equal({"/stays.txt"}, TestTree.Keys(Results.FilesCreated))
+        End Using
+    End Sub
+    <Fact>
+    Public Sub ShowStateWritesThePreviewAndThenWhatWasDone()
+        Using T As New TestTree
+            T.MakeFile("src/new.txt", 5)
+            T.MakeFile("src/changed.txt", 6, Stamp)
+            T.MakeFile("tgt/changed.txt", 3, Stamp.AddDays(-2))
+            T.MakeFile("tgt/gone.txt", 5)
+            T.MakeFile("src/newdir/f.txt", 5)
+            T.MakeFile("tgt/olddir/o.txt", 5)
+            T.Analyze(T.Pair)
+            Dim Stats As String = Path.Combine(T.Root, "Stats.txt")
+            Using SW As New StreamWriter(Stats, False)
+                Analysis.ShowState(SW, False)
+            End Using
+            Dim Lines As String() = File.ReadAllLines(Stats)
+            For Each Header As String In {"DirsToCopy -- (1)", "DirsToDelete -- (1)", "FilesToCreate -- (1)", "FilesToOverWrite -- (1)", "FilesToDelete -- (1)"}
+                Assert.Contains(Header, Lines)
+            Next
+            Assert.Contains(Lines, Function(L) L.StartsWith(vbTab & Path.Combine(T.Src, "new.txt") & " -- ("))
+            Assert.DoesNotContain(Lines, Function(L) L.StartsWith("FilesCreated"))
+
+            DoOperations.Execute(T.SrcList, T.TgtList, Function(Title, Key, Lst) False)
+            Using SW As New StreamWriter(Stats, False)
+                Analysis.ShowState(SW, True)
+            End Using
+            Lines = File.ReadAllLines(Stats)
+            For Each Header As String In {"DirsCopied -- (1)", "DirsDeleted -- (1)", "FilesCreated -- (1)", "FilesOverwritten -- (1)", "FilesDeleted -- (1)"}
+                Assert.Contains(Header, Lines)
+            Next
         End Using
     End Sub
 End Class

@@ -458,11 +458,15 @@ Public Class frmMain
             newpair.Append(IO.Path.GetFileName(txtSource.Text))
             newpair.Append("To")
             ' The target contributes only its drive letter. For example, source "D:\Work\Docs" and
-            ' target "E:\Backup" give "DocsToE". A root that does not end in ":\" is appended
-            ' whole. A drive-root source gives an empty file name, so the name starts with "To".
+            ' target "E:\Backup" give "DocsToE". A root that is only the directory separator (as
+            ' "/" under Mono) adds nothing, so "/tmp/m/src" to "/tmp/m/tgt" gives "srcTo". Any other
+            ' root that does not end in ":\" is appended whole. A drive-root source gives an empty
+            ' file name, so the name starts with "To".
             Dim root As String = IO.Path.GetPathRoot(txtTarget.Text)
             If root.EndsWith(":\") Then
                 root = root.Substring(0, root.Length - 2)
+            ElseIf root = IO.Path.DirectorySeparatorChar Then
+                root = ""
             End If
             newpair.Append(root)
             txtNewPairName.Text = newpair.ToString()

@@ -81,6 +81,7 @@ Public Class MirrorTests
             Assert.Equal({"/stays.txt"}, TestTree.Keys(Results.FilesCreated))
         End Using
     End Sub
+
     <Fact>
     Public Sub ShowStateWritesThePreviewAndThenWhatWasDone()
         Using T As New TestTree

@@ -119,8 +119,11 @@ Public Class Analysis
             End If
         Next
         For Each D As DirectoryItem In RDir.Directories
-            ' Only a subdirectory holding ignored content is kept and refined further; everything
-            ' else under the retained directory is deleted.
+            ' An ignored subdirectory, or an excluded one that the pair does not delete, stays as
+            ' it is. Otherwise only a subdirectory holding ignored content is kept and refined
+            ' further; everything else under the retained directory is deleted.
+            If D.DirAction = DirectoryItem.DirState.Ignore OrElse _
+                (D.DirAction = DirectoryItem.DirState.Exclude AndAlso Not FPair.DeleteExcluded) Then Continue For
             If D.HasIgnored Then        ' Allows processing of the include option
                 D.DirAction = DirectoryItem.DirState.Retain
                 AddUnique(Results.DirsRetained, D)
@@ -142,6 +145,8 @@ Public Class Analysis
         ' If target does contain current directory, selectively copy stuff in the directory to prevent overwrite
         ' by skipping selected contents
 
+        ' An excluded directory (ScanSrc marks an ignored one Exclude too) is never copied.
+        If CDir.DirAction = DirectoryItem.DirState.Exclude Then Return
         If Not (CDir.HasExcluded Or CDir.HasIgnored) Then
             ' This directory and its parents are not already in the target.  Note that if the current directory IS in the dictionary then all
             ' its parents will already have been added.  So this is the only chance to put parents in dictionary.

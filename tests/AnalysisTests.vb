@@ -85,7 +85,8 @@ Public Class AnalysisTests
     End Sub
 
     ''' <summary>
-    ''' Excluded names are neither copied nor, unless DeleteExcluded, deleted from the target.
+    ''' Excluded names, also inside a folder that only one side has, are neither copied nor, unless
+    ''' DeleteExcluded, deleted from the target.
     ''' </summary>
     <Theory>
     <InlineData(True)>
@@ -94,8 +95,10 @@ Public Class AnalysisTests
         Using T As New TestTree
             T.MakeFile("src/x.tmp", 1)
             T.MakeFile("src/bin/a.dll", 1)
+            T.MakeFile("src/new/bin/a.dll", 1)
             T.MakeFile("tgt/y.tmp", 1)
             T.MakeFile("tgt/bin/b.dll", 1)
+            T.MakeFile("tgt/old/bin/b.dll", 1)
             Dim FP As FolderPair = T.Pair
             FP.FileExclude = New List(Of String)({"*.tmp"})
             FP.DirExclude = New List(Of String)({"/bin/"})
@@ -106,11 +109,11 @@ Public Class AnalysisTests
             Assert.Empty(Results.DirsToCopy)
             If DeleteExcluded Then
                 Assert.Equal({"/y.tmp"}, TestTree.Keys(Results.FilesToDelete))
-                Assert.Equal({"/bin"}, TestTree.Keys(Results.DirsToDelete))
+                Assert.Equal({"/bin", "/old/bin"}, TestTree.Keys(Results.DirsToDelete))
             Else
                 Assert.Empty(Results.FilesToDelete)
                 Assert.Empty(Results.DirsToDelete)
-                Assert.Equal({"/bin"}, TestTree.Keys(Results.DirsExcluded))
+                Assert.Equal({"/bin", "/new/bin", "/old/bin"}, TestTree.Keys(Results.DirsExcluded))
             End If
         End Using
     End Sub
@@ -122,12 +125,13 @@ Public Class AnalysisTests
             T.MakeFile("tgt/cache/c.bin", 1)
             T.MakeFile("tgt/old/kept.keep", 1)
             T.MakeFile("tgt/old/gone.txt", 1)
+            T.MakeFile("tgt/old/cache/c.bin", 1)
             Dim FP As FolderPair = T.Pair
             FP.FileIgnore = New List(Of String)({"*.keep"})
             FP.DirIgnore = New List(Of String)({"/cache/"})
             T.Analyze(FP)
             Assert.Equal({"/notes.keep", "/old/kept.keep"}, TestTree.Keys(Results.FilesIgnored))
-            Assert.Equal({"/cache"}, TestTree.Keys(Results.DirsIgnored))
+            Assert.Equal({"/cache", "/old/cache"}, TestTree.Keys(Results.DirsIgnored))
             ' A target-only folder holding an ignored file is kept and only cleaned.
             Assert.Equal({"/old"}, TestTree.Keys(Results.DirsRetained))
             Assert.Equal({"/old/gone.txt"}, TestTree.Keys(Results.FilesToDelete))

@@ -31,9 +31,9 @@ Public Class DirList
         m_Dict = New Dictionary(Of String, DirectoryItem)
         m_Dict.Add(DirectorySeparatorChar, m_BaseDir)
         m_VolInfo = WinAPI.GetVolumeInfo(m_BaseDirPath)
-        ' Enum.Parse throws when the file system name is not a member name of FSOS, so the tree
-        ' walk is never reached.
-        m_OS = CType([Enum].Parse(GetType(FSOS), m_VolInfo.FileSystemName), FSOS)
+        ' A file system name that is not a member name of FSOS leaves m_OS at NotSet, so the
+        ' volume counts as not NTFS.
+        [Enum].TryParse(m_VolInfo.FileSystemName, m_OS)
         Dim DriveLetter As String = Path.GetPathRoot(m_BaseDirPath).Substring(0, 1)
         ' A UNC root begins with a separator rather than a letter, so its drive type stays
         ' Unknown.
@@ -95,19 +95,21 @@ Public Class DirList
 
     ''' <summary>
     ''' Example: base C:\Data and item C:\Data\Pics\2020 give the key \Pics\2020, and the base
-    ''' itself gives \. A path only one character longer than the base, such as the base with a
-    ''' trailing separator, is rejected.
+    ''' itself gives \. A path only one character longer than the base less any trailing separator,
+    ''' such as the base with a trailing separator, is rejected. A base that ends in a separator (a
+    ''' root such as /) leaves that separator in the key: base / and item /a give the key /a.
     ''' </summary>
     Friend Function SubDirKey(ByVal DI As Item) As String
         Dim FullName As String = DI.FullName
+        Dim BaseLength As Integer = m_BaseDirPath.TrimEnd(DirectorySeparatorChar).Length
         If Not FullName.StartsWith(m_BaseDirPath) Then
             Throw New ArgumentException(FullName & " is Not a SubDirectory of " & m_BaseDirPath)
         ElseIf FullName.Equals(m_BaseDirPath) Then
             Return DirectorySeparatorChar
-        ElseIf FullName.Length < m_BaseDirPath.Length + 2 Then
+        ElseIf FullName.Length < BaseLength + 2 Then
             Throw New ArgumentException(FullName & " is Not a SubDirectory of " & m_BaseDirPath)
         End If
-        Return FullName.Substring(m_BaseDirPath.Length)
+        Return FullName.Substring(BaseLength)
     End Function
 
     ''' <summary>
@@ -121,12 +123,13 @@ Public Class DirList
         dirName = GetDirectoryName(FilePath)
         fileName = GetFileName(FilePath)
         If Not dirName.StartsWith(m_BaseDirPath) Then Return Nothing
+        Dim BaseLength As Integer = m_BaseDirPath.TrimEnd(DirectorySeparatorChar).Length
         If dirName.Equals(m_BaseDirPath) Then
             dirPath = DirectorySeparatorChar
-        ElseIf dirName.Length < m_BaseDirPath.Length + 2 Then
+        ElseIf dirName.Length < BaseLength + 2 Then
             Return Nothing
         Else
-            dirPath = dirName.Substring(m_BaseDirPath.Length)
+            dirPath = dirName.Substring(BaseLength)
         End If
 
         If Not m_Dict.ContainsKey(dirPath) Then Return Nothing

@@ -32,7 +32,7 @@ Public Class DoOperations
         Next
 
         For Each D As IO.DirectoryInfo In DI.GetDirectories
-            Result = ClearAllAttr(D) Or Result
+            Result = ClearAllAttr(D) And Result
         Next
         Return Result
     End Function
@@ -316,7 +316,9 @@ UpdateSubDirs:
             Return
         End Try
 
-        Using BatFile As New IO.StreamWriter(BatchFP, False)
+        ' The shell reads a batch file in the console's OEM code page, so it is written in that
+        ' code page.
+        Using BatFile As New IO.StreamWriter(BatchFP, False, Text.Encoding.GetEncoding(Globalization.CultureInfo.CurrentCulture.TextInfo.OEMCodePage))
             ' Echo On makes each command appear in the captured output.
             BatFile.WriteLine("Echo On")
             For Each A As Actions In Actions

@@ -109,7 +109,7 @@ Public Class FolderPairs
 	''' <summary>
 	''' Writes one XML document per object into a single file: two log values, four global lists,
 	''' then every pair. The result is several documents in sequence, not one well-formed document.
-	''' An exception while opening the file is not caught here.
+	''' Returns False when writing fails. An exception while opening the file is not caught here.
 	''' </summary>
 	Public Shared Function ExportAll(ByVal appExportData As String) As Boolean
 		Using tw As New IO.StreamWriter(appExportData, False)
@@ -133,8 +133,10 @@ Public Class FolderPairs
 				Next
 			Catch ex As Exception
 				MyLog.WriteLine("Error: Exporting All Pairs -- " & ex.Message)
+				Return False
 			End Try
 		End Using
+		Return True
 	End Function
 
 	Public Shared Function Contains(ByVal Key As String) As Boolean

@@ -134,7 +134,7 @@ Public Class SettingsTests
             FolderPairs.Add(B)
             FolderPairs.FileExclude.Add("*.tmp")
             Dim ExportFile As String = Path.Combine(T.Root, "AllPairs.xml")
-            FolderPairs.ExportAll(ExportFile)
+            Assert.True(FolderPairs.ExportAll(ExportFile))
             FolderPairs.Remove("Beta")
 
             Using Import As New frmImportPair

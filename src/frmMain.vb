@@ -573,7 +573,11 @@ Public Class frmMain
         ' A right click raises Click too; it opens the context menu and must not start a scan,
         ' which disables that menu.
         If TypeOf e Is MouseEventArgs AndAlso CType(e, MouseEventArgs).Button = MouseButtons.Right Then Exit Sub
+        ' A click while a pair is still being scanned or mirrored is passed over: the workers take
+        ' one scan at a time, and the mirror works through the shared Results lists.
+        If bgwSource.IsBusy OrElse bgwTarget.IsBusy OrElse laProcStatus.Text.Equals("Performing Mirror") Then Exit Sub
         ' sender is late-bound. Its Tag holds the FolderPair stored by MakePairButton.
+        Dim ShownFP As FolderPair = ActiveFP
         ActiveFP = sender.tag
         Me.CurrentButton = sender
         Me.PrevFont = CurrentButton.Font
@@ -583,13 +587,14 @@ Public Class frmMain
         tsslLeft.Text = "Checking for Available Directories"
         Application.DoEvents()
         MyLog.WriteLine("Pair Selected -- " & ActiveFP.Name)
-        ' Both directories are checked before any UI state changes. A failure only restores the
-        ' button font and the status text.
+        ' Both directories are checked before any UI state changes. A failure only restores
+        ' ActiveFP, the button font and the status text, so a pair already shown keeps its options.
         If IO.Directory.Exists(ActiveFP.Source) = False Then
             MsgBox(ActiveFP.Source & " Is not Available", MsgBoxStyle.Exclamation, "Directory Unavailable")
             MyLog.WriteLine(ActiveFP.Source & " Is not Available")
             CurrentButton.Font = PrevFont
             tsslLeft.Text = "Ready"
+            ActiveFP = ShownFP
             Exit Sub
         End If
         If IO.Directory.Exists(ActiveFP.Target) = False Then
@@ -597,6 +602,7 @@ Public Class frmMain
             MyLog.WriteLine(ActiveFP.Target & " Is not Available")
             CurrentButton.Font = PrevFont
             tsslLeft.Text = "Ready"
+            ActiveFP = ShownFP
             Exit Sub
         End If
 
@@ -607,6 +613,7 @@ Public Class frmMain
         cmdProcCancel.Enabled = False
         cmdProcPreview.Enabled = False
         cmdProcDetails.Enabled = False
+        cmdProcExecute.Enabled = False
         ZeroState()
         pnlProcess.Visible = True
         pnlProcess.BringToFront()
@@ -620,9 +627,11 @@ Public Class frmMain
         tsslLeft.Text = "Building Content Lists"
         Application.DoEvents()
         MyLog.WriteLine("Building Content for " & ActiveFP.Name)
-        ' The event is reset before either worker starts so it cannot carry a Set left over from
-        ' the previous pair.
+        ' The event and both flags are reset before either worker starts so they cannot carry a
+        ' Set or True left over from the previous pair.
         BothBuilt.Reset()
+        SourceBuilt = False
+        TargetBuilt = False
         ' The target is started first, but start order does not matter: CheckPairInfoDone waits
         ' for both flags.
         bgwTarget.RunWorkerAsync(ActiveFP.Target)
@@ -721,6 +730,10 @@ Public Class frmMain
     End Sub
 
     Private Sub bgwSource_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwSource.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            ScanFailed(e.Error)
+            Exit Sub
+        End If
         MyLog.WriteLine("Src ET: " & SrcList.ElapsedTime())
         SourceBuilt = True
         CheckPairInfoDone()
@@ -734,9 +747,27 @@ Public Class frmMain
     End Sub
 
     Private Sub bgwTarget_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwTarget.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            ScanFailed(e.Error)
+            Exit Sub
+        End If
         MyLog.WriteLine("Tgt ET: " & TgtList.ElapsedTime())
         TargetBuilt = True
         CheckPairInfoDone()
+    End Sub
+
+    ''' <summary>
+    ''' A scan that threw leaves its flag False, so CheckPairInfoDone never previews a missing or
+    ''' earlier list. The user is told, and Cancel returns the form to its idle state.
+    ''' </summary>
+    Private Sub ScanFailed(ByVal Ex As Exception)
+        MsgBox(Ex.Message, MsgBoxStyle.Exclamation, "Directory Scan Failed")
+        MyLog.WriteLine("Error: Directory Scan -- " & Ex.Message)
+        CurrentButton.Font = PrevFont
+        Me.Cursor = Cursors.Default
+        laProcStatus.Text = "Scan Failed"
+        tsslLeft.Text = "Ready"
+        cmdProcCancel.Enabled = True
     End Sub
 
     Private Sub cmdProcCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdProcCancel.Click

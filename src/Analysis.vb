@@ -56,14 +56,12 @@ Public Class Analysis
 #Region "Shared Utility routines for Analysis"
     Private Shared Function InList(S As String, FList As IList(Of String)) As Boolean
         ' Detects if a file or directory MatchName is included in a particular list designating exclusion or inclusion
-        Dim LNet4Debugger As Boolean = True
-
         S = S.ToLower
         For Each M As String In FList
             ' Like honours the wildcards *, ? and # and [ ] ranges. Both sides are lowercased, so
             ' matching ignores case. The first matching pattern ends the scan, and an empty list
             ' never matches.
-            If S Like M.ToLower Then Return LNet4Debugger
+            If S Like M.ToLower Then Return True
         Next
         Return False
     End Function
@@ -500,8 +498,7 @@ Public Class Analysis
             OutFile = .FileName
             Dim SW As New StreamWriter(.FileName)
             .Dispose()
-            Dim TLev As Integer = 0
-            WriteTree(SW, DInfo, TLev)
+            WriteTree(SW, DInfo, 0)
             SW.Close()
             ' Opens the report with the program registered for its extension.
             OpenDocument(OutFile)
@@ -513,13 +510,12 @@ Public Class Analysis
         ' Writes out the stream in a form that allows visualization of the tree structures for analysis
 
         Dim i As Integer
-        Dim S As Integer = 1
         Dim J As Integer
         Dim Sp As New System.Text.StringBuilder(128)
         ' Each level adds one "|---"; a directory at TLev 2 is written as "|---|---Name --
         ' (Copy)".
         If TLev > 0 Then
-            For J = S To TLev
+            For J = 1 To TLev
                 Sp.Append("|---")
             Next J
             SW.Write(Sp.ToString & Dir.Name)
@@ -574,7 +570,7 @@ Public Class Analysis
             Dim S As String
             ' Attributes are read from the file currently at FullName before the list is written.
             For Each S In Globals.KeyArray(Results.FilesOverWritten.Keys)
-                ' Data usually exists in Synchronizer.FilesOverWritten!!
+                ' Data usually exists in Results.FilesOverWritten!!
                 Results.FilesOverWritten(S).Attributes = CType(New FileInfo(Results.FilesOverWritten(S).FullName).Attributes, FileAttribute)
             Next
             ShowList(SW, "FilesOverwritten", Results.FilesOverWritten)
@@ -613,7 +609,7 @@ Public Class Analysis
                 Sb.Append(", " & CType(Dr.Attributes, WinAPI.FILE_ATTRIBUTE).ToString)
             Else
                 Fi = CType(DList(S), FileItem)
-                Sb.Append(CType(DList(S), FileItem).FileAction.ToString)
+                Sb.Append(Fi.FileAction.ToString)
                 Sb.Append(", " & CType(Fi.Attributes, WinAPI.FILE_ATTRIBUTE).ToString)
             End If
             Sb.Append(")")

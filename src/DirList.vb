@@ -187,8 +187,7 @@ Public Class DirList
     Public ReadOnly Property ElapsedTime As String
         Get
             Dim ET As TimeSpan = m_stop - m_start
-            Dim s As String = String.Format("{0:D2}:{1:D2}:{2:D2}:{3:D2}", ET.Hours, ET.Minutes, ET.Seconds, ET.Milliseconds)
-            Return s
+            Return String.Format("{0:D2}:{1:D2}:{2:D2}:{3:D2}", ET.Hours, ET.Minutes, ET.Seconds, ET.Milliseconds)
         End Get
     End Property
 

@@ -44,9 +44,8 @@ Public Class ElapTimer
         End If
         Dim span As TimeSpan = dt - m_start
         ' For 1 h 2 min 3 s 45 ms this gives "Name - 01:02:03:45.".
-        Dim resultstr As String = String.Format("{4} - {0:D2}:{1:D2}:{2:D2}:{3:D2}.", _
+        Return String.Format("{4} - {0:D2}:{1:D2}:{2:D2}:{3:D2}.", _
             span.Hours, span.Minutes, span.Seconds, span.Milliseconds, m_name)
-        Return resultstr
     End Function
 
 End Class

@@ -170,7 +170,7 @@ Public Class frmLogging
         Implements IComparer(Of ToolStripButton)
 
         Public Function Compare(ByVal x As System.Windows.Forms.ToolStripButton, ByVal y As System.Windows.Forms.ToolStripButton) As Integer Implements System.Collections.Generic.IComparer(Of System.Windows.Forms.ToolStripButton).Compare
-            Return CType(x, ToolStripItem).Text.CompareTo(CType(y, ToolStripItem).Text)
+            Return x.Text.CompareTo(y.Text)
 
         End Function
     End Class

@@ -621,7 +621,6 @@ Public Class frmMain
         laProcSource.Text = ActiveFP.Source
         laProcTarget.Text = ActiveFP.Target
         SetOptionLabels()
-        Dim saveCsr As Cursor = Me.Cursor
         Me.Cursor = Cursors.WaitCursor
         laProcStatus.Text = "Building Content Lists"
         tsslLeft.Text = "Building Content Lists"
@@ -902,7 +901,7 @@ Public Class frmMain
             For Each key In KeyArray(files.Keys)
                 ' GetFileItem is given the full path (target root plus key), while the directory
                 ' lookup above uses the bare key.
-                Dim fidtgt As FileItem = DirectCast(Me.TgtList.GetFileItem(Me.TgtList.FullName & key), FileItem)
+                Dim fidtgt As FileItem = Me.TgtList.GetFileItem(Me.TgtList.FullName & key)
                 If fidtgt Is Nothing = False Then
                     ' Replace the Orig FileItem from the Source With the "Real" target
                     ' The Orig has Zero Size and We Have Overwritten the LastWrite time

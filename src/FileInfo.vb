@@ -338,27 +338,27 @@ Public Class RootItem
 
 	Public Sub New(ByVal DirectoryName As String)
 		MyBase.New(Nothing, New WinAPI.ItemData(Path.GetDirectoryName(DirectoryName)))
-		Dim File As New DirectoryInfo(DirectoryName)
+		Dim DirInfo As New DirectoryInfo(DirectoryName)
 		' A drive root such as "C:\" has Name "C:\", so it is stored as "C:" with no containing
 		' folder.
-		If File.Name.ToUpper Like "[A-Z]:" & Path.DirectorySeparatorChar Then
+		If DirInfo.Name.ToUpper Like "[A-Z]:" & Path.DirectorySeparatorChar Then
 			m_data.DirectoryName = ""
-			m_data.cFileName = File.Name.Substring(0, 2)
+			m_data.cFileName = DirInfo.Name.Substring(0, 2)
 		Else
-			m_data.cFileName = File.Name
+			m_data.cFileName = DirInfo.Name
 		End If
-		Dim Ticks As Int64 = File.CreationTimeUtc.ToFileTimeUtc
+		Dim Ticks As Int64 = DirInfo.CreationTimeUtc.ToFileTimeUtc
 		' Splits the 64-bit file time into two 32-bit halves. Example: &H01D0000012345678 gives
 		' high &H01D00000 and low &H12345678. Masking first keeps each value in UInteger range so
 		' CType does not overflow.
 		m_data.ftCreationTimeHigh = CType((Ticks >> 32) And &HFFFFFFFFL, UInteger)
 		m_data.ftCreationTimeLow = CType(Ticks And &HFFFFFFFFL, UInteger)
-		Dim wTicks As Int64 = File.LastWriteTimeUtc.ToFileTimeUtc
+		Dim wTicks As Int64 = DirInfo.LastWriteTimeUtc.ToFileTimeUtc
 		m_data.ftLastWriteTimeHigh = CType((wTicks >> 32) And &HFFFFFFFFL, UInteger)
 		m_data.ftLastWriteTimeLow = CType(wTicks And &HFFFFFFFFL, UInteger)
-		Dim aTicks As Int64 = File.LastAccessTimeUtc.ToFileTimeUtc
+		Dim aTicks As Int64 = DirInfo.LastAccessTimeUtc.ToFileTimeUtc
 		m_data.ftLastAccessTimeHigh = CType((aTicks >> 32) And &HFFFFFFFFL, UInteger)
 		m_data.ftLastAccessTimeLow = CType(aTicks And &HFFFFFFFFL, UInteger)
-		m_data.dwFileAttributes = File.Attributes
+		m_data.dwFileAttributes = DirInfo.Attributes
 	End Sub
 End Class

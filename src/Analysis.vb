@@ -440,7 +440,7 @@ Public Class Analysis
     End Function
 
     Private Shared Function HandleNewer(SrcFi As FileItem, TgtFi As FileItem) As FileItem.FileState
-        ' Called when a case of Source file is newer than the target is identified
+        ' Called when a case of Target file is newer than the source is identified
         ' Asks if overwrite should proceed and sets the individual file state accordingly
         ' Can pass files tagged as skipped as they should never get here
 
